@@ -26,6 +26,7 @@ Partial Class truyen
         Me.ten = New System.Windows.Forms.TextBox()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.matkhau = New System.Windows.Forms.TextBox()
+        Me.truyenfile = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'Label2
@@ -65,11 +66,22 @@ Partial Class truyen
         Me.matkhau.Size = New System.Drawing.Size(100, 23)
         Me.matkhau.TabIndex = 3
         '
+        'truyenfile
+        '
+        Me.truyenfile.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.truyenfile.Location = New System.Drawing.Point(137, 120)
+        Me.truyenfile.Name = "truyenfile"
+        Me.truyenfile.Size = New System.Drawing.Size(94, 34)
+        Me.truyenfile.TabIndex = 4
+        Me.truyenfile.Text = "Truyền"
+        Me.truyenfile.UseVisualStyleBackColor = True
+        '
         'truyen
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(380, 180)
+        Me.Controls.Add(Me.truyenfile)
         Me.Controls.Add(Me.matkhau)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.ten)
@@ -87,4 +99,5 @@ Partial Class truyen
     Friend WithEvents ten As System.Windows.Forms.TextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents matkhau As System.Windows.Forms.TextBox
+    Friend WithEvents truyenfile As System.Windows.Forms.Button
 End Class
