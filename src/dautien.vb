@@ -54,7 +54,7 @@ Public Class dautien
         tim1 = False
         i = 1
         ten2 = ""
-        For j = 0 To sodv
+        For j = 1 To sodv
             If Trim(listtinh.Text) = Trim(Tendonvi(j)) Then
                 tim1 = True
                 Exit For
