@@ -10,10 +10,10 @@ Public Class dautien
 
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         Dim ten2 As String
-        Dim i, j As Integer
+        Dim j As Integer
         Dim tim1 As Boolean
         tim1 = False
-        i = 1
+        Static i As Integer = 1
         ten2 = ""
         For j = 0 To sodv
             If Trim(listtinh.Text) = Trim(Tendonvi(j)) And Trim(Matkhau(j)) = Trim(tmatkhau.Text) Then
@@ -49,10 +49,10 @@ Public Class dautien
 
     Private Sub chapnhan_Click(sender As System.Object, e As System.EventArgs) Handles chapnhan.Click
         Dim ten2 As String
-        Dim i, j As Integer
+        Dim j As Integer
         Dim tim1 As Boolean
         tim1 = False
-        i = 1
+        Static i As Integer = 1
         ten2 = ""
         For j = 1 To sodv
             If Trim(listtinh.Text) = Trim(Tendonvi(j)) Then
