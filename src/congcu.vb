@@ -30,7 +30,6 @@ Module congcu
     End Function
     Public Sub Rconfig(filename As String)
         Dim read As StreamReader
-        Dim trave As String = ""
         If filename = "" Then Exit Sub
         read = My.Computer.FileSystem.OpenTextFileReader(filename, Encoding.UTF8)
         _diachi = read.ReadLine
@@ -81,7 +80,6 @@ Module congcu
         read.Close()
     End Sub
     Public Function dsfile(duongdan As String, kieufile As String) As FileInfo()
-        Dim trave As String = ""
         Dim folder As New DirectoryInfo(duongdan)
         Dim cacFile As FileInfo() = folder.GetFiles(kieufile)
         Return (cacFile)
