@@ -3,7 +3,7 @@ Public Class dautien
         Docdstinh(Windows.Forms.Application.StartupPath & "\dstinh.txt")
         Dim i As Integer
         For i = 1 To sodv
-            listtinh.Items().Add(Tendonvi(i))
+            listtinh.Items.Add(Tendonvi(i))
         Next
         listtinh.SelectedIndex = 0
     End Sub
